@@ -78,9 +78,9 @@ Public Class Form1
             IPEndPoint1 = New IPEndPoint(2130706433L, 6454)
             IPEndPoint1.Port = 6454
             While (running = True)
-                ' Reading waits until more than 525 bytes are buffered, so short datagrams are
-                ' never taken alone.
-                If Client.Available > 525 Then
+                ' Any waiting datagram is read, whatever its size; the length check below drops
+                ' the short ones.
+                If Client.Available > 0 Then
                     Dim received As Byte() = Client.Receive(IPEndPoint1)
                     ' 530 is 18 header bytes plus 512 channel bytes; shorter packets are dropped
                     ' and the last good values stay in DMXData.

@@ -1,0 +1,56 @@
+Imports System.Runtime.InteropServices
+
+''' <summary>
+''' Closing kills the whole process, so this test starts the program as a child and closes its window as a
+''' user's close reaches it under X11: the client message WM_PROTOCOLS / WM_DELETE_WINDOW.
+''' </summary>
+Public Class CloseTests
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal display As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal display As IntPtr, ByVal w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef count As Integer) As Integer
+    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal display As IntPtr, ByVal w As IntPtr, ByRef name As IntPtr) As Integer
+    Private Declare Function XInternAtom Lib "libX11.so.6" (ByVal display As IntPtr, ByVal name As String, ByVal onlyIfExists As Boolean) As IntPtr
+    Private Declare Function XSendEvent Lib "libX11.so.6" (ByVal display As IntPtr, ByVal w As IntPtr, ByVal propagate As Boolean, ByVal mask As IntPtr, ByVal ev As Long()) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal display As IntPtr) As Integer
+
+    Private Shared Sub CloseWindow(title As String)
+        Dim display = XOpenDisplay(IntPtr.Zero)
+        Dim root, parent, children As IntPtr
+        Dim count As Integer
+        XQueryTree(display, XDefaultRootWindow(display), root, parent, children, count)
+        For i = 0 To count - 1
+            Dim window = Marshal.ReadIntPtr(children, i * IntPtr.Size)
+            Dim name As IntPtr
+            If XFetchName(display, window, name) <> 0 AndAlso Marshal.PtrToStringAnsi(name) = title Then
+                ' XClientMessageEvent: type ClientMessage (33), window, message_type, format 32, data.l(0)
+                Dim ev(23) As Long
+                ev(0) = 33
+                ev(4) = window.ToInt64()
+                ev(5) = XInternAtom(display, "WM_PROTOCOLS", False).ToInt64()
+                ev(6) = 32
+                ev(7) = XInternAtom(display, "WM_DELETE_WINDOW", False).ToInt64()
+                XSendEvent(display, window, False, IntPtr.Zero, ev)
+            End If
+        Next
+        XCloseDisplay(display)
+    End Sub
+
+    <Fact>
+    Public Sub Job6_Close_ClosesTheBoardAndEndsTheProgram()
+        Dim start As New ProcessStartInfo("mono", $"""{GetType(Form1).Assembly.Location}""") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using program = Process.Start(start)
+            Try
+                Assert.Equal("OpenDevice 0", program.StandardOutput.ReadLine())
+                For attempt = 1 To 30
+                    CloseWindow("ArtNet 2 USB - Example Lighting")
+                    If program.WaitForExit(500) Then Exit For
+                Next
+                Assert.True(program.HasExited)
+                Assert.EndsWith("CloseDevice" & vbLf, program.StandardOutput.ReadToEnd())
+            Finally
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+    End Sub
+End Class

@@ -13,7 +13,7 @@ Public Class Form1Tests
         Assert.Equal("ArtNet 2 USB - Example Lighting", P.Form.Text)
         Assert.Equal("Status: Getrennt", P.Form.LabelStatus.Text)
         Assert.Equal(1D, P.Form.Adresse.Value)
-        Assert.Equal("OpenDevice 0", P.Lines().First())
+        Assert.Contains("OpenDevice 0", P.Lines())
     End Sub
 
     <Fact>

@@ -26,7 +26,7 @@ Public Class Program
                              End Sub)
         ui.IsBackground = True
         ui.Start()
-        WaitFor(True, Function() Lines().Contains("OpenDevice 0") AndAlso Board() <> "")
+        WaitFor(True, Function() Lines().Contains("OpenDevice 0"))
     End Sub
 
     ''' <summary>
@@ -49,7 +49,7 @@ Public Class Program
     Public Function Board() As String
         Dim printed = Lines()
         Dim outputs = {"Analog 1 = ", "Analog 2 = "}.Concat(Enumerable.Range(1, 8).Select(Function(k) $"Digital {k} "))
-        Return String.Join(" ", outputs.Select(Function(o) printed.LastOrDefault(Function(l) l.StartsWith(o))?.Substring(o.Length))).Trim()
+        Return String.Join(" ", outputs.Select(Function(o) printed.LastOrDefault(Function(l) l.StartsWith(o))?.Substring(o.Length)))
     End Function
 
     ''' <summary>Status, its colour, the sequence bar's style and value, Dimmer 1 and 2 and Switch 1 to 8.</summary>

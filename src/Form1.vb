@@ -70,6 +70,7 @@ Public Class Form1
         ' The copy counter is declared outside the receive loop, so it must go back to 0 after
         ' every packet.
         Dim n As Integer = 0
+        Do
         Try
             Client = New UdpClient()
             Client.ExclusiveAddressUse = False
@@ -106,13 +107,13 @@ Public Class Form1
             End While
             Client.Close()
         Catch ex As Exception
-            ' Any exception closes the socket and restarts listening by calling Listen again,
-            ' which makes a new client.
+            ' Any exception closes the socket, and the loop restarts listening with a new client
+            ' while running stays True.
             If Client IsNot Nothing Then
                 Client.Close()
             End If
-            Listen()
         End Try
+        Loop While running
     End Sub
     ''' <summary>
     ''' Because Adresse is 1-based and DMXData 0-based, start address s gives analog 1 from channel

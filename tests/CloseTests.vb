@@ -1,8 +1,12 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Runtime.InteropServices
+Imports ArtNet2USB.Tests.Program
 
 ''' <summary>
-''' Closing kills the whole process, so this test starts the program as a child and closes its window as a
-''' user's close reaches it under X11: the client message WM_PROTOCOLS / WM_DELETE_WINDOW.
+''' Closing kills the whole process, and a start while UDP 6454 is taken needs a process of its own, so these tests
+''' start the program as a child. The close test closes its window as a user's close reaches it under X11: the client
+''' message WM_PROTOCOLS / WM_DELETE_WINDOW.
 ''' </summary>
 Public Class CloseTests
     Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
@@ -35,11 +39,38 @@ Public Class CloseTests
         XCloseDisplay(display)
     End Sub
 
+    ''' <summary>The program in a child process, with the 1 MB thread stacks that Windows gives.</summary>
+    Private Shared Function StartProgram() As Process
+        Return Process.Start(New ProcessStartInfo("bash", $"-c ""ulimit -s 1024 && exec mono '{GetType(Form1).Assembly.Location}'""") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+    End Function
+
+    <Fact>
+    Public Sub Job2_Receive_WaitsWhileAnotherProgramHoldsThePort()
+        Dim other As New UdpClient() With {.ExclusiveAddressUse = True}
+        other.Client.Bind(New IPEndPoint(IPAddress.Any, 6454))
+        Using program = StartProgram()
+            Try
+                Assert.Equal("OpenDevice 0", program.StandardOutput.ReadLine())
+                Thread.Sleep(10000)
+                other.Close()
+                Thread.Sleep(500)
+                Send(ArtDmx(1, 128))
+                Dim line As String
+                Do
+                    line = program.StandardOutput.ReadLine()
+                Loop Until line Is Nothing OrElse line = "Analog 1 = 128"
+                Assert.Equal("Analog 1 = 128", line)
+            Finally
+                other.Close()
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Job6_Close_ClosesTheBoardAndEndsTheProgram()
-        Dim start As New ProcessStartInfo("mono", $"""{GetType(Form1).Assembly.Location}""") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True}
-        Using program = Process.Start(start)
+        Using program = StartProgram()
             Try
                 Assert.Equal("OpenDevice 0", program.StandardOutput.ReadLine())
                 For attempt = 1 To 30

@@ -75,7 +75,7 @@ Public Class Form1
             Client = New UdpClient()
             Client.ExclusiveAddressUse = False
             ' 6454 is the standard Art-Net UDP port.
-            Client = New UdpClient(6454)
+            Client.Client.Bind(New IPEndPoint(IPAddress.Any, 6454))
             IPEndPoint1 = New IPEndPoint(2130706433L, 6454)
             IPEndPoint1.Port = 6454
             While (running = True)

@@ -190,10 +190,11 @@ Public Class Form1
 
     ''' <summary>
     ''' Runs every 25 ms, but updates the controls only once per new packet because Schongelesen is
-    ''' set True at the end.
+    ''' set True first, so a packet that arrives during the update is shown at the next tick.
     ''' </summary>
     Private Sub TimerAkt_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAkt.Tick
         If Schongelesen = False Then
+            Schongelesen = True
             ' Connected is shown only while the first byte of the last packet equals 65.
             If data(0) = 65 Then
                 LabelStatus.Text = ("Status: Verbunden")
@@ -249,7 +250,6 @@ Public Class Form1
             Else
                 CheckBox8.Checked = False
             End If
-            Schongelesen = True
         End If
     End Sub
 

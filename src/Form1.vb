@@ -26,7 +26,7 @@ Public Class Form1
     Dim data(530) As Byte
     Dim length As Integer
     Dim IP As IPAddress
-    Dim ListenName As Thread
+    Dim ListenThread As Thread
 
     'GUI Deklarationen
     Dim Schongelesen As Boolean = False
@@ -180,8 +180,8 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Must be True before the thread starts, or Listen would leave its loop at once.
         running = True
-        ListenName = New Thread(AddressOf Listen)
-        ListenName.Start()
+        ListenThread = New Thread(AddressOf Listen)
+        ListenThread.Start()
         ' The board at card address 0 is opened before USBOut begins writing to it.
         OpenDevice(0)
         USBAusgabe = New Thread(AddressOf USBOut)

@@ -35,7 +35,7 @@ Public Class Program
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         GetType(Form1).GetField("running", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Form, False)
-        CType(GetType(Form1).GetField("ListenName", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form), Thread).Join()
+        CType(GetType(Form1).GetField("ListenThread", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form), Thread).Join()
         Form.Invoke(Sub() Form.Dispose())
     End Sub
 

@@ -121,9 +121,8 @@ Public Class Form1
     ''' and 3 to 10. The maximum 502 reaches index 510, inside the 512 received channels.
     ''' </summary>
     Public Sub USBOut()
-        Dim m As Integer = 1
-        ' m is never changed, so this loop runs until the process ends.
-        While m = 1
+        ' This loop runs until the process ends.
+        While True
             OutputAnalogChannel(1, DMXData(Adresse.Value - 1))
             OutputAnalogChannel(2, DMXData(Adresse.Value))
             ' A switch is set only at exactly 255; any lower value, even 254, clears it.

@@ -40,11 +40,9 @@ Public Class Form1
     Dim Prozess As Process
 
     'k8055d - DLL Import
+    ' Channel numbers given to these calls are 1-based: the code drives analog channels 1 and 2
+    ' and digital channels 1 to 8.
     Private Declare Function OpenDevice Lib "k8055d.dll" (ByVal CardAddress As Integer) As Integer
-    ''' <summary>
-    ''' Channel numbers given to these calls are 1-based: the code drives analog channels 1 and 2
-    ''' and digital channels 1 to 8.
-    ''' </summary>
     Private Declare Sub CloseDevice Lib "k8055d.dll" ()
     Private Declare Function ReadAnalogChannel Lib "k8055d.dll" (ByVal Channel As Integer) As Integer
     Private Declare Sub ReadAllAnalog Lib "k8055d.dll" (ByRef Data1 As Integer, ByRef Data2 As Integer)
@@ -101,7 +99,7 @@ Public Class Form1
                         Schongelesen = False
                     End If
                 Else
-                    ' Without this pause the loop would spin while no full packet is waiting.
+                    ' Without this pause the loop would spin while no datagram is waiting.
                     Thread.Sleep(50)
                 End If
             End While
